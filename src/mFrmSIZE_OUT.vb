@@ -778,7 +778,7 @@ Public Class mFrmSIZE_OUT
             ' match on "00" finds codes 0 to 99.
             mstrSQL_Where = " AND TO_CHAR(CD,'FM0000') LIKE '" & mstrSearch1.Replace("'", "''") & "'   "
         Else
-            mstrSQL_Where = " AND NM  LIKE  '" & mstrSearch2.Replace("'", "''") & "' "
+            mstrSQL_Where = " AND B.NM  LIKE  '" & mstrSearch2.Replace("'", "''") & "' "
         End If
     End Sub
 
