@@ -28,7 +28,7 @@ Public Class JobTests
                     f.txtinPnl1_F.Text = "2" : f.txtinPnl1_T.Text = "11"
                     f.txtinPnl2_F.Text = "2" : f.txtinPnl2_T.Text = "3"
                     Press(f, Keys.F11)
-                    Assert.Equal(Expected({2, 10, 11}, {2, 3}), GridRows(f).OrderBy(Function(r) r))
+                    Assert.Equal(Expected({2, 10, 11}, {2, 3}).OrderBy(Function(r) r), GridRows(f).OrderBy(Function(r) r))
                 End Sub)
     End Sub
 
@@ -73,6 +73,67 @@ Public Class JobTests
                     Assert.False(f.dgvBody.Visible)
                     Assert.Equal({"0", "9999", "0", "9999"}, {f.txtinPnl1_F.Text, f.txtinPnl1_T.Text, f.txtinPnl2_F.Text, f.txtinPnl2_T.Text})
                 End Sub)
+    End Sub
+
+    ''' <summary>開いたレポート画面（ページができてから）</summary>
+    Friend Shared Function ReportShown(ByVal f As Form) As Boolean
+        Return TypeOf f Is mFrmRptPrint AndAlso CType(f, mFrmRptPrint).Viewer1.Document IsNot Nothing AndAlso CType(f, mFrmRptPrint).Viewer1.Document.Pages.Count > 0
+    End Function
+
+    Friend Shared Function Texts(ByVal objPage As DataDynamics.ActiveReports.Document.Page) As String()
+        Return objPage.Items.Select(Function(i) If(i.Text, "")).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Job06_PreviewShowsTheReportAndF9PrintsIt()
+        Prepare()
+        Dim dtmFrom As DateTime = Now
+        Dim doc As DataDynamics.ActiveReports.Document.Document = Nothing
+        RunMain(Sub(f)
+                    Answer(AddressOf ReportShown,
+                           Sub(x)
+                               doc = CType(x, mFrmRptPrint).Viewer1.Document
+                               AnswerPrint(True)
+                               Press(CType(x, mFrmRptPrint).Viewer1, Keys.F9)
+                           End Sub)
+                    Press(f, Keys.F5)
+                End Sub)
+        Assert.Single(doc.Pages)
+        Dim strTexts As String() = Texts(doc.Pages(0))
+        For Each strText As String In {"サイズ検索（　一覧表示　）", "Size_Out", "Ver 1.00 ", "アイテム", "アイテム名", "サイズ区分", "サイズ", "サイズ名"}
+            Assert.Contains(strText, strTexts)
+        Next
+        Assert.Contains(strTexts, Function(t) t.StartsWith("印字日時 : " & Now.ToString("yyyy年MM月dd日")))
+        Assert.Equal(5, strTexts.Count(Function(t) t = "Ｔシャツ"))
+        Assert.Equal(3, strTexts.Count(Function(t) t.StartsWith("ウエスト")))
+        Assert.Equal(14, doc.Pages(0).Items.Where(Function(i) i.Kind = DataDynamics.ActiveReports.Document.PageItemKind.Fill).Count)
+        Assert.Contains(LogLines(), Function(l) l.EndsWith("サイズコードプレビュー ,文書管理連番 :00000001,担当者 : 000000000001"))
+        Assert.Contains("ワイシャツ", PrintedText(dtmFrom))
+    End Sub
+
+    <Fact>
+    Public Sub Job07_DirectPrintGoesToTheNamedPrinter()
+        Prepare("PDF")
+        Dim dtmFrom As DateTime = Now
+        RunMain(Sub(f) Press(f, Keys.F6))
+        Assert.Contains("ジャケット", PrintedText(dtmFrom))
+        Assert.Contains(LogLines(), Function(l) l.Contains("サイズコード即印字 ,文書管理連番 :00000001"))
+    End Sub
+
+    <Fact>
+    Public Sub Job08_PdfIsWrittenToTheChosenFile()
+        Prepare()
+        Dim strFile As String = Nothing
+        RunMain(Sub(f)
+                    strFile = IO.Path.Combine(mstrWork, "サイズコード.PDF")
+                    AnswerSave(strFile)
+                    Press(f, Keys.F7)
+                End Sub)
+        Dim strText As String = PdfText(strFile)
+        For Each strPart As String In {"サイズ検索", "アイテム名", "Ｔシャツ", "ウエスト70"}
+            Assert.Contains(strPart, strText)
+        Next
+        Assert.Contains(LogLines(), Function(l) l.Contains("サイズコードＰＤＦ ,文書管理連番 :00000001"))
     End Sub
 
     <Fact>

@@ -117,6 +117,37 @@ Public Module UiHelper
             End Sub)
     End Sub
 
+    ''' <summary>次の印刷ダイアログで OK かキャンセルを押す</summary>
+    Public Sub AnswerPrint(ByVal blnOK As Boolean)
+        Answer(Function(f) f.GetType.Name = "DialogForm" AndAlso f.Text = "Print",
+               Sub(f) CType(If(blnOK, f.AcceptButton, f.CancelButton), Button).PerformClick())
+    End Sub
+
+    ''' <summary>PDF の文字（pdftotext）</summary>
+    Public Function PdfText(ByVal strFile As String) As String
+        Dim psi As New ProcessStartInfo("pdftotext", """" & strFile & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(psi)
+            Dim strText As String = p.StandardOutput.ReadToEnd
+            p.WaitForExit()
+            Return strText
+        End Using
+    End Function
+
+    ''' <summary>dtmFrom より後に cups-pdf の印刷キュー（~/PDF へ書く）が出した PDF の文字。30 秒待つ</summary>
+    Public Function PrintedText(ByVal dtmFrom As DateTime) As String
+        Dim strDir As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        For intI As Integer = 1 To 60
+            If IO.Directory.Exists(strDir) Then
+                For Each fi As IO.FileInfo In New IO.DirectoryInfo(strDir).GetFiles("*.pdf").Where(Function(x) x.LastWriteTime >= dtmFrom)
+                    Dim strText As String = PdfText(fi.FullName)
+                    If strText.Trim <> "" Then Return strText
+                Next
+            End If
+            Threading.Thread.Sleep(500)
+        Next
+        Return ""
+    End Function
+
     ''' <summary>コントロールの保護された On〜 を呼び、利用者の操作と同じイベントを起こす</summary>
     Public Sub Fire(ByVal c As Control, ByVal strOn As String, ByVal e As EventArgs)
         c.GetType.GetMethod(strOn, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(c, {e})
