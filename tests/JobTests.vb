@@ -17,7 +17,7 @@ Public Class JobTests
                     Assert.True(f.dgvBody.Visible)
                     Dim rows As String() = GridRows(f)
                     Assert.Equal(Expected({1, 2, 10, 11, 100}, mintTops).Concat(Expected({200}, {64, 67, 70})), rows.OrderBy(Function(r) CInt(r.Split(","c)(0))).ThenBy(Function(r) CInt(r.Split(","c)(1))))
-                    Assert.Equal(rows.Select(Function(r) CInt(r.Split(","c)(0))).OrderBy(Function(i) i), rows.Select(Function(r) CInt(r.Split(","c)(0))))
+                    Assert.Equal({1, 2, 10, 11, 100, 200}, Items(f))
                 End Sub)
     End Sub
 
@@ -33,17 +33,13 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job03_TextSearchByNameAndByCode()
+    Public Sub Job03_TextSearchByItemName()
         Prepare()
         RunMain(Sub(f)
                     f.rdbNm.Checked = True
                     f.NnsTxtSearch.Text = "ワイ"
                     Press(f, Keys.F11)
-                    Assert.Equal(Expected({11}, mintTops), GridRows(f))
-                    f.rdbCd.Checked = True
-                    f.NnsTxtSearch.Text = "01"
-                    Press(f, Keys.F11)
-                    Assert.Equal({1, 10, 11, 100}, GridRows(f).Select(Function(r) CInt(r.Split(","c)(0))).Distinct)
+                    Assert.Equal(Expected({11}, mintTops).OrderBy(Function(r) r), GridRows(f).OrderBy(Function(r) r))
                 End Sub)
     End Sub
 

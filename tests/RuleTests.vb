@@ -6,10 +6,6 @@ Public Class RuleTests
         Return "WITH RECURSIVE N(X) AS (SELECT 1 UNION ALL SELECT X + 1 FROM N WHERE X < " & intCount & ") INSERT INTO BUMON SELECT 1, 1000 + X, 'アイテム' || X, 6 FROM N;"
     End Function
 
-    Private Shared Function Items(ByVal f As mFrmSIZE_OUT) As Integer()
-        Return GridRows(f).Select(Function(r) CInt(r.Split(","c)(0))).Distinct.ToArray
-    End Function
-
     <Fact>
     Public Sub SearchWithNoRowSaysSoAndHidesTheList()
         Prepare()

@@ -163,6 +163,11 @@ Public Module UiHelper
         Return f.dgvBody.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("BUMON").Value.ToString & "," & r.Cells("SUB").Value.ToString).ToArray
     End Function
 
+    ''' <summary>一覧に出たアイテム（並び順）</summary>
+    Public Function Items(ByVal f As mFrmSIZE_OUT) As Integer()
+        Return GridRows(f).Select(Function(r) CInt(r.Split(","c)(0))).Distinct.ToArray
+    End Function
+
     ''' <summary>ログファイルの行</summary>
     Public Function LogLines() As String()
         Dim strLog As String = IO.Path.Combine(mstrWork, "Size_Out.log")
