@@ -14,7 +14,7 @@ Namespace clsBUMON
             cmd.Parameters.AddWithValue("KAISYA", mintKaisya)
             cmd.Parameters.AddWithValue("CD", mintCd)
             Dim objNM As Object = cmd.ExecuteScalar()
-            mstrBumon_Name = If(objNM Is Nothing OrElse IsDBNull(objNM), "", objNM.ToString)
+            mstrBumon_Name = Convert.ToString(objNM)
             Return objNM IsNot Nothing
         End Function
 

@@ -82,7 +82,7 @@ Namespace clsCommDB
             cmd.Parameters.AddWithValue("NO1", intNo1)
             cmd.Parameters.AddWithValue("NO2", intNo2)
             Dim objMsg As Object = cmd.ExecuteScalar()
-            mstrMsg_1 = If(objMsg Is Nothing OrElse IsDBNull(objMsg), "", objMsg.ToString)
+            mstrMsg_1 = Convert.ToString(objMsg)
             Return mstrMsg_1 <> ""
         End Function
 

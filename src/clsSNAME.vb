@@ -16,7 +16,7 @@ Namespace clsSNAME
             cmd.Parameters.AddWithValue("MAIN", mintMain)
             cmd.Parameters.AddWithValue("SUB", mlngSub)
             Dim objNM As Object = cmd.ExecuteScalar()
-            mstrSname_Name = If(objNM Is Nothing OrElse IsDBNull(objNM), "", objNM.ToString)
+            mstrSname_Name = Convert.ToString(objNM)
             Return objNM IsNot Nothing
         End Function
 
