@@ -544,11 +544,10 @@ Public Class mFrmSIZE_OUT
         mstrSQL_Main = ""
         mstrSQL_Where = ""
         
-        ' The first build after load finds both values still 0 when a parent passed a code,
-        ' because the defaults are skipped in that case. Only the From box is then read, and
-        ' subP_継承 has locked it to that code, so the query matches that one item. With the
-        ' defaults 0 and 9999 the values differ, so the From and To boxes give a range.
-        If mlngCond1_From = mlngCond1_To Then
+        ' While subP_継承 has locked panel 1 to the parent's code (until F3's subP_Reset opens
+        ' it again), only the From box is read, so the query matches that one item. Otherwise
+        ' the From and To boxes give a range.
+        If Not txtinPnl1_F.Enabled Then
             sng_flg = True
             mlngCond1_From = CType(txtinPnl1_F.Text, Long)
         Else

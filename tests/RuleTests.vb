@@ -32,6 +32,36 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub AnEqualRangeDoesNotStickAndOnlyALockedItemSearchesAlone()
+        Prepare()
+        RunMain(Sub(f)
+                    f.txtinPnl1_F.Text = "10" : f.txtinPnl1_T.Text = "10"
+                    Press(f, Keys.F11)
+                    Assert.Equal({10}, Items(f))
+                    f.txtinPnl1_T.Text = "100"
+                    Press(f, Keys.F11)
+                    Assert.Equal({10, 11, 100}, Items(f))
+                    f.txtinPnl1_T.Text = "10"
+                    Press(f, Keys.F11)
+                    Press(f, Keys.F3)
+                    Press(f, Keys.F11)
+                    Assert.Equal({1, 2, 10, 11, 100, 200}, Items(f))
+                End Sub)
+        RunUi(Sub()
+                  Dim frm As New mFrmSIZE_OUT With {.mintInMode = 1, .mintInKaisya = 1, .mlngInCond1_From = 10}
+                  frm.ShowDialog()
+              End Sub,
+              Sub(f)
+                  Press(f, Keys.F11)
+                  Assert.Equal({10}, Items(f))
+                  Press(f, Keys.F3)
+                  Press(f, Keys.F11)
+                  Assert.Equal({1, 2, 10, 11, 100, 200}, Items(f))
+              End Sub)
+        Assert.Empty(mlstMsg)
+    End Sub
+
+    <Fact>
     Public Sub AThousandRowsAskWhetherToGoOn()
         Prepare(strSql:=MoreItems(195))
         mresMsg = DialogResult.No
