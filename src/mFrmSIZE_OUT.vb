@@ -514,8 +514,8 @@ Public Class mFrmSIZE_OUT
         'メインSQL 
 
 
-        mlngCond3_From = CType(txtinPnl2_F.Text, Long)
-        mlngCond3_To = CType(txtinPnl2_T.Text, Long)
+        mlngCond3_From = Val(txtinPnl2_F.Text)
+        mlngCond3_To = Val(txtinPnl2_T.Text)
 
         mstrSQL_Main = mstrSQL_Main & " SELECT "
         mstrSQL_Main = mstrSQL_Main & "  NVL(SUB, 0 )      AS SUB "
@@ -526,8 +526,8 @@ Public Class mFrmSIZE_OUT
         ' MAIN 6 is the same fixed value fncSize_GetNM uses, and SUB 0 rows are excluded.
         mstrSQL_Main = mstrSQL_Main & "   AND MAIN = 6 "
 
-        ' Both bounds are concatenated as Long, so only a number reaches the SQL text. CType
-        ' throws on a box that is not a number, such as an empty one.
+        ' Both bounds are concatenated as Long, so only a number reaches the SQL text. Val reads
+        ' an empty box as 0.
         mstrSQL_Main = mstrSQL_Main & "   AND SUB   BETWEEN  " & mlngCond3_From & " AND " & mlngCond3_To
         mstrSQL_Main = mstrSQL_Main & "   AND SUB <> 0  "
 
@@ -549,15 +549,15 @@ Public Class mFrmSIZE_OUT
         ' the From and To boxes give a range.
         If Not txtinPnl1_F.Enabled Then
             sng_flg = True
-            mlngCond1_From = CType(txtinPnl1_F.Text, Long)
+            mlngCond1_From = Val(txtinPnl1_F.Text)
         Else
             sng_flg = False
-            mlngCond1_From = CType(txtinPnl1_F.Text, Long)
-            mlngCond1_To = CType(txtinPnl1_T.Text, Long)
+            mlngCond1_From = Val(txtinPnl1_F.Text)
+            mlngCond1_To = Val(txtinPnl1_T.Text)
         End If
 
-        mlngCond3_From = CType(txtinPnl2_F.Text, Long)     '1998.12.26 質問＆要望
-        mlngCond3_To = CType(txtinPnl2_T.Text, Long)       '1998.12.26 質問＆要望
+        mlngCond3_From = Val(txtinPnl2_F.Text)     '1998.12.26 質問＆要望
+        mlngCond3_To = Val(txtinPnl2_T.Text)       '1998.12.26 質問＆要望
 
         mstrSQL_Main = mstrSQL_Main & " SELECT "
         mstrSQL_Main = mstrSQL_Main & "  NVL(B.CD  , 0 )      AS BUMON "
@@ -1189,7 +1189,7 @@ Public Class mFrmSIZE_OUT
     Private Sub txtinPnl1_F_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl1_F.LostFocus
         Dim strItemNM As String = Nothing
 
-        fncItem_GetNM(txtinPnl1_F.Text, strItemNM)
+        fncItem_GetNM(Val(txtinPnl1_F.Text), strItemNM)
         txtinPnl1_F.Text = txtinPnl1_F.Text
         lblinPnl1_F.Text = strItemNM
 
@@ -1225,12 +1225,12 @@ Public Class mFrmSIZE_OUT
         Dim intFitem As Integer
         Dim intTitem As Integer
 
-        fncItem_GetNM(txtinPnl1_T.Text, strItemNM)
+        fncItem_GetNM(Val(txtinPnl1_T.Text), strItemNM)
         txtinPnl1_T.Text = txtinPnl1_T.Text
         lblinPnl1_T.Text = strItemNM
 
-        intFitem = CInt(txtinPnl1_F.Text)
-        intTitem = CInt(txtinPnl1_T.Text)
+        intFitem = Val(txtinPnl1_F.Text)
+        intTitem = Val(txtinPnl1_T.Text)
         ' Reversed bounds only trigger a warning. BETWEEN with the low value above the high value
         ' returns no rows.
         If intFitem > intTitem Then
@@ -1271,7 +1271,7 @@ Public Class mFrmSIZE_OUT
 
         Dim strItemNM As String = Nothing
 
-        fncSize_GetNM(CInt(txtinPnl2_F.Text), strItemNM)
+        fncSize_GetNM(Val(txtinPnl2_F.Text), strItemNM)
         txtinPnl2_F.Text = txtinPnl2_F.Text
         lblinPnl2_F.Text = strItemNM
 
@@ -1308,12 +1308,12 @@ Public Class mFrmSIZE_OUT
         Dim intFitem As Integer
         Dim intTitem As Integer
 
-        fncSize_GetNM(CInt(txtinPnl2_T.Text), strItemNM)
+        fncSize_GetNM(Val(txtinPnl2_T.Text), strItemNM)
         txtinPnl2_T.Text = txtinPnl2_T.Text
         lblinPnl2_T.Text = strItemNM
 
-        intFitem = CInt(txtinPnl2_F.Text)
-        intTitem = CInt(txtinPnl2_T.Text)
+        intFitem = Val(txtinPnl2_F.Text)
+        intTitem = Val(txtinPnl2_T.Text)
         If intFitem > intTitem Then
             If gobjCommDB.FncGET_MSG(16, 16) Then
                 MsgBox(gobjCommDB.mstrMsg_1)

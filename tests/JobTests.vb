@@ -57,6 +57,13 @@ Public Class JobTests
                     Fire(f.cboinPnl1_T, "OnSelectionChangeCommitted", EventArgs.Empty)
                     Assert.Equal("100", f.txtinPnl1_T.Text)
                     Assert.Equal("ジャケット", f.lblinPnl1_T.Text)
+                    ' 空にした From の箱は 0 と読む（離れても検索しても落ちない）
+                    f.txtinPnl1_F.Text = "" : f.txtinPnl2_F.Text = ""
+                    For Each c As Control In {f.txtinPnl1_F, f.txtinPnl1_T, f.txtinPnl2_F, f.txtinPnl2_T}
+                        Fire(c, "OnLostFocus", EventArgs.Empty)
+                    Next
+                    Press(f, Keys.F11)
+                    Assert.Equal({1, 2, 10, 11, 100}, Items(f))
                 End Sub)
     End Sub
 
@@ -178,6 +185,9 @@ Public Class JobTests
               End Sub,
               Sub(f)
                   Assert.Equal(5, f.cboinPnl2_F.Items.Count)
+                  f.cboinPnl2_T.SelectedIndex = 2
+                  Fire(f.cboinPnl2_T, "OnSelectionChangeCommitted", EventArgs.Empty)
+                  Assert.Equal({"3", "Mサイズ"}, {f.txtinPnl2_T.Text, f.lblinPnl2_T.Text})
                   f.dgvBody.CurrentCell = f.dgvBody.Rows(6).Cells("BUMON")
                   Press(f, Keys.F12)
                   Assert.True(f.IsDisposed OrElse Not f.Visible)
