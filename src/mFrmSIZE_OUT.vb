@@ -341,17 +341,17 @@ Public Class mFrmSIZE_OUT
         '初期表示
 
         CntFP.mcntFPintF_FUNC(0) = True   '   A 全て有効
-        CntFP.mcntFPintF_FUNC(1) = True
-        CntFP.mcntFPstrL_NAME(1) = "F1"
-        CntFP.mcntFPstrB_NAME(1) = "終了"
-        CntFP.mcntFPcolBColor(1) = Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = Color.Black
+        CntFP.mcntFPintF_FUNC(F終了) = True
+        CntFP.mcntFPstrL_NAME(F終了) = "F1"
+        CntFP.mcntFPstrB_NAME(F終了) = "終了"
+        CntFP.mcntFPcolBColor(F終了) = Color.LightCoral
+        CntFP.mcntFPcolFColor(F終了) = Color.Black
 
-        CntFP.mcntFPintF_FUNC(3) = False
-        CntFP.mcntFPstrL_NAME(3) = "F3"
-        CntFP.mcntFPstrB_NAME(3) = "中止"
-        CntFP.mcntFPcolBColor(3) = Color.LightPink
-        CntFP.mcntFPcolFColor(3) = Color.Red
+        CntFP.mcntFPintF_FUNC(F中止) = False
+        CntFP.mcntFPstrL_NAME(F中止) = "F3"
+        CntFP.mcntFPstrB_NAME(F中止) = "中止"
+        CntFP.mcntFPcolBColor(F中止) = Color.LightPink
+        CntFP.mcntFPcolFColor(F中止) = Color.Red
 
         ' 印刷 -- FOR R_01
         CntFP.mcntFPintF_FUNC(F印刷) = True
@@ -692,7 +692,7 @@ Public Class mFrmSIZE_OUT
         If mode = 0 Then
             dgvBody.Visible = False
 
-            Fkey(3) = False
+            Fkey(F中止) = False
             Fkey(F選択) = False
             ' Order matters here. Checking rdbCd fires pnlCd_Kana_Ctrl, which selects partial
             ' match, and the next line then switches it to front match.
@@ -706,7 +706,7 @@ Public Class mFrmSIZE_OUT
             dgvBody.Visible = True
 
             ' F3 cancel is offered only while results are shown.
-            Fkey(3) = True
+            Fkey(F中止) = True
 
             If mintMode = 1 Then
                 Fkey(F選択) = True
