@@ -137,7 +137,7 @@ Partial Public Class ReptSize_Out
     End Sub
 
 
-    Private Sub Rpt_Out2_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
+    Private Sub ReptSize_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
         Dim row As DataRow
         Dim intCol As Integer
 

@@ -10,7 +10,7 @@ Public Class mFrmRptPrint
     ''' Date and document serial are fetched before branching, so every mode logs the serial issued
     ''' for this run.
     ''' </summary>
-    Private Sub mFrmRptSize_get_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub mFrmRptPrint_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '現在日時を得る
         gobjCommDB.pfcGetSysdate()
@@ -142,7 +142,7 @@ Public Class mFrmRptPrint
         End If
     End Sub
 
-    Private Sub virPrtViewer_ToolClick(ByVal sender As Object, ByVal e As DataDynamics.ActiveReports.Toolbar.ToolClickEventArgs) Handles Viewer1.ToolClick
+    Private Sub Viewer1_ToolClick(ByVal sender As Object, ByVal e As DataDynamics.ActiveReports.Toolbar.ToolClickEventArgs) Handles Viewer1.ToolClick
         If e.Tool.Id = 333 Then '印刷
             Call subPRINT_Go()
         ElseIf e.Tool.Id = 444 Then '終了

@@ -96,7 +96,7 @@ Public Class mFrmSIZE_OUT
         CType(sender, TextBox).SelectAll()
     End Sub
 
-    Private Sub mFrmBUMON_OUT_FormClosed(ByVal sender As System.Object, _
+    Private Sub mFrmSIZE_OUT_FormClosed(ByVal sender As System.Object, _
                                          ByVal e As System.Windows.Forms.FormClosedEventArgs) _
                                          Handles Me.FormClosed
 
@@ -654,7 +654,7 @@ Public Class mFrmSIZE_OUT
         NnsTxtSearch.Focus()
     End Sub
 
-    Private Sub rdbKana_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbNm.CheckedChanged
+    Private Sub rdbNm_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbNm.CheckedChanged
         pnlCd_Kana_Ctrl()
         NnsTxtSearch.Focus()
     End Sub
@@ -1055,7 +1055,7 @@ Public Class mFrmSIZE_OUT
     ''' <summary>
     ''' Column 0 is BUMON in the 登録済み layout.
     ''' </summary>
-    Private Sub dgvSIRKRT_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellContentClick
+    Private Sub dgvBody_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellContentClick
         If e.ColumnIndex = 0 Then
             'F選択押し
             Call subOutData_Set()
@@ -1148,7 +1148,7 @@ Public Class mFrmSIZE_OUT
         cboinPnl2_T.DisplayMember = "SUBNM"
     End Sub
 
-    Private Sub cboinPnl1_F_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl1_F.SelectionChangeCommitted
+    Private Sub cboinPnl1_F_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl1_F.SelectionChangeCommitted
 
         ' SelectedIndex indexes gdtbItem.Rows directly. That works because the combo is bound to
         ' this same table.
@@ -1186,7 +1186,7 @@ Public Class mFrmSIZE_OUT
     ''' <summary>
     ''' This runs on LostFocus and shows the BUMON name for the typed code.
     ''' </summary>
-    Private Sub txtinPnl1_F_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl1_F.LostFocus
+    Private Sub txtinPnl1_F_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl1_F.LostFocus
         Dim strItemNM As String = Nothing
 
         fncItem_GetNM(Val(txtinPnl1_F.Text), strItemNM)
@@ -1195,7 +1195,7 @@ Public Class mFrmSIZE_OUT
 
     End Sub
 
-    Private Sub cboinPnl1_T_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl1_T.SelectionChangeCommitted
+    Private Sub cboinPnl1_T_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl1_T.SelectionChangeCommitted
         Dim dr As DataRow = gdtbItem.Rows(cboinPnl1_T.SelectedIndex)
 
         txtinPnl1_T.Text = dr("CD")
@@ -1220,7 +1220,7 @@ Public Class mFrmSIZE_OUT
         Me.SelectNextControl(txtinPnl1_T, True, True, True, True)
     End Sub
 
-    Private Sub txtinPnl1_T_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl1_T.LostFocus
+    Private Sub txtinPnl1_T_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl1_T.LostFocus
         Dim strItemNM As String = Nothing
         Dim intFitem As Integer
         Dim intTitem As Integer
@@ -1240,7 +1240,7 @@ Public Class mFrmSIZE_OUT
         End If
     End Sub
 
-    Private Sub cboinPnl2_F_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl2_F.SelectionChangeCommitted
+    Private Sub cboinPnl2_F_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl2_F.SelectionChangeCommitted
 
         Dim dr As DataRow = gdtbSize.Rows(cboinPnl2_F.SelectedIndex)
 
@@ -1267,7 +1267,7 @@ Public Class mFrmSIZE_OUT
         Me.SelectNextControl(txtinPnl2_F, True, True, True, True)
     End Sub
 
-    Private Sub txtinPnl2_F_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl2_F.LostFocus
+    Private Sub txtinPnl2_F_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl2_F.LostFocus
 
         Dim strItemNM As String = Nothing
 
@@ -1277,7 +1277,7 @@ Public Class mFrmSIZE_OUT
 
     End Sub
 
-    Private Sub cboinPnl2_T_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl2_T.SelectionChangeCommitted
+    Private Sub cboinPnl2_T_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboinPnl2_T.SelectionChangeCommitted
 
         Dim dr As DataRow = gdtbSize.Rows(cboinPnl2_T.SelectedIndex)
 
@@ -1303,7 +1303,7 @@ Public Class mFrmSIZE_OUT
         Me.SelectNextControl(txtinPnl2_T, True, True, True, True)
     End Sub
 
-    Private Sub txtinPnl2_T_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl2_T.LostFocus
+    Private Sub txtinPnl2_T_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtinPnl2_T.LostFocus
         Dim strItemNM As String = Nothing
         Dim intFitem As Integer
         Dim intTitem As Integer
