@@ -18,7 +18,7 @@ Partial Public Class ReptSize_Out
     ''' the report is created; rows added later are not printed and the progress bar maximum is not
     ''' updated.
     ''' </summary>
-    Dim mintDitailMax As Integer = gDBTable.Rows.Count 'データ取得用
+    Dim mintDetailMax As Integer = gDBTable.Rows.Count 'データ取得用
     Dim mintMaxPage As Integer                  '全体のページ数
     Dim mintPage As Integer                     'ページ
     Dim mbln1LinePrint As Boolean               '1行空白行印刷済みフラグ
@@ -132,7 +132,7 @@ Partial Public Class ReptSize_Out
         Fields("SEQ").Value = Format(gobjCommDB.mintPrintSEQ_999, "#######0")
         Fields("DATE").Value = Format(Now, "印字日時 : yyyy年MM月dd日 HH:mm:ss")     '作成日
 
-        gcntFP.mcntFPintPbar(0) = mintDitailMax
+        gcntFP.mcntFPintPbar(0) = mintDetailMax
 
     End Sub
 
@@ -142,7 +142,7 @@ Partial Public Class ReptSize_Out
         Dim intCol As Integer
 
         '-----<< 一覧の最後に達した？ >>-----
-        If (mintI > mintDitailMax - 1) Then
+        If (mintI > mintDetailMax - 1) Then
             ' The record pointer starts at 0, so an empty table ends the report here without
             ' printing any detail row.
             eArgs.EOF = True    ' 最後

@@ -62,7 +62,7 @@ Namespace clsCommDB
         End Sub
 
         ''' <summary>会社の文書管理連番を 1 進めて mintPrintSEQ_999 に読む。</summary>
-        Public Sub pfcGetRrinrSEQ_999()
+        Public Sub pfcGetPrintSEQ_999()
             Dim cmd As New OracleClient.OracleCommand("UPDATE PRINTSEQ SET SEQ = SEQ + 1 WHERE KAISYA = :KAISYA", mcnnMate)
             cmd.Parameters.AddWithValue("KAISYA", Xml初期設定.Xml会社)
             cmd.ExecuteNonQuery()

@@ -16,7 +16,7 @@ Public Class mFrmRptPrint
         gobjCommDB.pfcGetSysdate()
 
         '文書管理連番
-        gobjCommDB.pfcGetRrinrSEQ_999()
+        gobjCommDB.pfcGetPrintSEQ_999()
 
         ' 1 previews, 2 prints at once, 3 writes a PDF; any other value leaves the form open with
         ' an empty viewer.
@@ -24,7 +24,7 @@ Public Class mFrmRptPrint
             Case 1  'プレビュー
                 ' The worker only marshals subCreateRun back to the UI thread, so the report is
                 ' built after Load returns and the form can appear first.
-                Dim thd As New System.Threading.Thread(AddressOf Thread1)
+                Dim thd As New System.Threading.Thread(AddressOf subCreateRun_Thread)
                 thd.IsBackground = True
                 thd.SetApartmentState(System.Threading.ApartmentState.STA)
                 thd.Start()
@@ -74,7 +74,7 @@ Public Class mFrmRptPrint
         End Select
     End Sub
 
-    Private Sub Thread1()
+    Private Sub subCreateRun_Thread()
         Me.Viewer1.Invoke(New CreatereportDelegate(AddressOf subCreateRun))
     End Sub
 

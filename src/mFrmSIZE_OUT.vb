@@ -474,7 +474,7 @@ Public Class mFrmSIZE_OUT
         ElseIf e = FＰＤＦ Then
             ' The report opens only when the dialog returned status 0. Status 1 is cancel, 2 is a
             ' wrong extension, and anything else is an error.
-            If subPDFFile_Out() = 0 Then
+            If fncPDFFile_Out() = 0 Then
                 gintPrintType = 3
                 mFrmRptPrint.ShowDialog()
                 mFrmRptPrint = Nothing
@@ -1359,7 +1359,7 @@ Public Class mFrmSIZE_OUT
     ''' This reuses the CSV dialog settings for the PDF path and returns its status, where 0 means a
     ''' file was chosen.
     ''' </summary>
-    Private Function subPDFFile_Out() As Integer
+    Private Function fncPDFFile_Out() As Integer
         Dim strWK_PATH As String
         Dim intWk As Integer
 
@@ -1383,7 +1383,7 @@ Public Class mFrmSIZE_OUT
             MsgBox("ＰＤＦ書込み　エラーが検出されました。 ", , "キャンセル")
         End If
 
-        subPDFFile_Out = intWk
+        fncPDFFile_Out = intWk
 
     End Function
 
