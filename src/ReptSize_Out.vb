@@ -98,7 +98,6 @@ Partial Public Class ReptSize_Out
     End Sub
 
     Private Sub rptSize_Out_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DataInitialize
-        Dim intCol As Integer
 
         '-----<< ヘッダータイトル >>-----
         txtHead.Text = gstrTXT_head  'ヘッダータイトル設定 'アイテムヘッダ印字
@@ -139,7 +138,6 @@ Partial Public Class ReptSize_Out
 
     Private Sub ReptSize_Out_FetchData(ByVal sender As Object, ByVal eArgs As DataDynamics.ActiveReports.ActiveReport.FetchEventArgs) Handles Me.FetchData
         Dim row As DataRow
-        Dim intCol As Integer
 
         '-----<< 一覧の最後に達した？ >>-----
         If (mintI > mintDetailMax - 1) Then
@@ -174,13 +172,12 @@ Partial Public Class ReptSize_Out
         ' ActiveReports treats the backslash as a level separator, so the department is the parent
         ' bookmark and the size name its child; department "10" with size "S" gives "(10)10\(S)S".
         Detail.AddBookmark("(" & lblBUMON.Text & ")" & lblBUMON.Text & "\(" & lblNM.Text & ")" & lblNM.Text)
-        Dim col As Color
         ' The counter starts at 1 and is never reset, so the first row keeps the default colour,
         ' every second row is WhiteSmoke, and the banding carries on across page breaks.
         If i Mod 2 = 0 Then
             Detail.BackColor = Color.WhiteSmoke
         Else
-            Detail.BackColor = col
+            Detail.BackColor = Color.Empty
         End If
         i += 1
     End Sub

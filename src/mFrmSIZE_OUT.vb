@@ -120,8 +120,6 @@ Public Class mFrmSIZE_OUT
                           ByVal e As System.EventArgs) _
                           Handles MyBase.Load
         '初期処理
-        Dim objProcess As Process = System.Diagnostics.Process.GetCurrentProcess
-        Dim CommDB As clsCommDB.mclsCommDB
         gstrAPL_PATH = Application.StartupPath
         gobjCommDB.mstrPATH = gstrAPL_PATH
         ' End stops the process at once, and FormClosed does not run.
@@ -305,7 +303,6 @@ Public Class mFrmSIZE_OUT
     End Sub
 
     Private Sub subP_Reset()
-        Dim strCondNM As String = Nothing
 
         lblinPnl1_F.Text = ""
         cboinPnl1_F.Visible = True
@@ -492,7 +489,6 @@ Public Class mFrmSIZE_OUT
             mblnOutFlag = True
 
         End If
-        e = 0
     End Sub
 
     Private Sub subNewSQL_Set(ByVal intMode As Integer)
@@ -755,10 +751,10 @@ Public Class mFrmSIZE_OUT
 
         If rdbCd.Checked = True Then
             mintSearchMode = 1
-            mstrSearch1 = (NnsTxtSearch.Text.Trim)
+            mstrSearch1 = NnsTxtSearch.Text.Trim
         Else
             mintSearchMode = 2
-            mstrSearch2 = (NnsTxtSearch.Text.Trim)
+            mstrSearch2 = NnsTxtSearch.Text.Trim
         End If
 
         ' Front match gives "12" as '12%', and partial match gives '%12%'. Both strings are built,
@@ -783,8 +779,6 @@ Public Class mFrmSIZE_OUT
 
     Private Function fcGet_Exec() As Boolean
         '実行ボタン処理（データチェック含む）
-        Dim intI As Integer
-        Dim decRecCnt As Decimal = 0
 
         ' This repaints the form before the query blocks the UI thread.
         Me.Refresh()
@@ -799,9 +793,6 @@ Public Class mFrmSIZE_OUT
             If mintMode = 1 Then
                 Fkey(F選択) = True
             End If
-
-            ' データ件数
-            decRecCnt = gDBTable.Rows.Count
 
             ' With no rows this returns False, so callers never reach Rows(0). A True result
             ' always means at least one row.
@@ -830,10 +821,10 @@ Public Class mFrmSIZE_OUT
             End If
 
             ' Up to 10 rows gives a width of 760, and more rows gives 780.
-            If decRecCnt <= 10 Then
-                dgvBody.Width = 770 - 10
+            If gDBTable.Rows.Count <= 10 Then
+                dgvBody.Width = 760
             Else
-                dgvBody.Width = 790 - 10
+                dgvBody.Width = 780
             End If
 
             ' Columns bind by DataPropertyName. BUMON, BUMONNM, MAIN, SUB and NM must match the
@@ -868,7 +859,6 @@ Public Class mFrmSIZE_OUT
         Dim iColumn As Integer
         Dim iRow As Integer
         Dim txtColumn_Text As New DataGridViewTextBoxColumn
-        Dim cboMst As New DataGridViewButtonColumn
 
         '既存のIndexにいれた列を削除
         For iRow = dgvBody.Columns.Count - 1 To 0 Step -1
@@ -893,7 +883,6 @@ Public Class mFrmSIZE_OUT
 
         'Rowの挿入
         '第02列   グループコード   2.    11pt     7Width
-        Dim iRow_Of As Integer = 2
 
         '理系マテ：データ管理マテ：属性情報：アイテムサイズ属性：アイテム属性２(ユーザー定義名２)：サイズコード
         txtColumn_Text = Nothing
@@ -908,7 +897,6 @@ Public Class mFrmSIZE_OUT
         txtColumn_Text = Nothing
         iColumn = iColumn + 1
 
-        iRow_Of = 3
         '理系マテ：データ管理マテ：属性情報：アイテムサイズ属性：アイテム属性２(ユーザー定義名２)：サイズコード
         txtColumn_Text = Nothing
         txtColumn_Text = New DataGridViewTextBoxColumn
@@ -923,7 +911,6 @@ Public Class mFrmSIZE_OUT
         iColumn = iColumn + 1
 
         '第29列   列なし    7.    11pt     7Width
-        iRow_Of = 4
 
         txtColumn_Text = Nothing
         txtColumn_Text = New DataGridViewTextBoxColumn
@@ -944,7 +931,6 @@ Public Class mFrmSIZE_OUT
         Dim iColumn As Integer
         Dim iRow As Integer
         Dim txtColumn_Text As New DataGridViewTextBoxColumn
-        Dim cboMst As New DataGridViewButtonColumn
 
         '既存のIndexにいれた列を削除
         For iRow = dgvBody.Columns.Count - 1 To 0 Step -1
@@ -958,7 +944,6 @@ Public Class mFrmSIZE_OUT
 
         'Rowの挿入
         '第02列   グループコード   2.    11pt     7Width
-        Dim iRow_Of As Integer = 2
 
         '理系マテ：データ管理マテ：属性情報：アイテムサイズ属性：アイテム属性１(ユーザー定義名２)：アイテムコード
         txtColumn_Text = Nothing
@@ -973,7 +958,6 @@ Public Class mFrmSIZE_OUT
         txtColumn_Text = Nothing
         iColumn = iColumn + 1
 
-        iRow_Of = 3
         '理系マテ：データ管理マテ：属性情報：アイテムサイズ属性：アイテム属性１(ユーザー定義名２)：アイテムコード
         txtColumn_Text = Nothing
         txtColumn_Text = New DataGridViewTextBoxColumn
@@ -987,7 +971,6 @@ Public Class mFrmSIZE_OUT
         txtColumn_Text = Nothing
         iColumn = iColumn + 1
 
-        iRow_Of = 4
         '理系マテ：データ管理マテ：属性情報：アイテムサイズ属性：アイテム属性２(ユーザー定義名２)：サイズコード
         txtColumn_Text = Nothing
         txtColumn_Text = New DataGridViewTextBoxColumn
@@ -1001,7 +984,6 @@ Public Class mFrmSIZE_OUT
         txtColumn_Text = Nothing
         iColumn = iColumn + 1
 
-        iRow_Of = 4
         '理系マテ：データ管理マテ：属性情報：アイテムサイズ属性：アイテム属性２(ユーザー定義名２)：サイズコード
         txtColumn_Text = Nothing
         txtColumn_Text = New DataGridViewTextBoxColumn
@@ -1015,7 +997,6 @@ Public Class mFrmSIZE_OUT
         txtColumn_Text = Nothing
         iColumn = iColumn + 1
 
-        iRow_Of = 5
         '理系マテ：データ管理マテ：属性情報：アイテムサイズ属性：アイテム属性２(ユーザー定義名２)：サイズコード
         txtColumn_Text = Nothing
         txtColumn_Text = New DataGridViewTextBoxColumn
@@ -1087,7 +1068,6 @@ Public Class mFrmSIZE_OUT
 
     Private Sub subItemNM()
 
-        Dim strSql As String = ""
         Dim key(0) As DataColumn
 
         ' Columns are defined only on first use. If the BUMON load succeeds, the whole table is
@@ -1112,7 +1092,6 @@ Public Class mFrmSIZE_OUT
     End Sub
 
     Private Sub subSizeNM()
-        Dim strSql As String = ""
         Dim key(0) As DataColumn
 
         If gdtbSize.Columns.Count = 0 Then
@@ -1360,7 +1339,6 @@ Public Class mFrmSIZE_OUT
     ''' file was chosen.
     ''' </summary>
     Private Function fncPDFFile_Out() As Integer
-        Dim strWK_PATH As String
         Dim intWk As Integer
 
         ' ＰＤＦ書出し -- FOR SHOW
@@ -1372,7 +1350,6 @@ Public Class mFrmSIZE_OUT
         gobjCommDB.mstrCSV_Write_Filter = "PDFファイル(*.pdf)|*.PDF"          ' ***
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".PDF"                        ' ***
         gobjCommDB.pfcCSV_Write_Main()
-        strWK_PATH = gobjCommDB.mstrCSV_Write_File_Name
         intWk = gobjCommDB.mintCSV_Write_Status
 
         If intWk = 1 Then
@@ -1388,7 +1365,6 @@ Public Class mFrmSIZE_OUT
     End Function
 
     Private Sub subＣＳＶ書出処理()
-        Dim strWK_PATH As String
         Dim intWk As Integer
 
         ' ＣＳＶ書出し -- FOR SHOW
@@ -1404,7 +1380,6 @@ Public Class mFrmSIZE_OUT
         gobjCommDB.mstrCSV_Write_Filter = "CSVファイル(*.csv)|*.CSV"          ' ***
         gobjCommDB.mstrCSV_Write_Filter_Chk = ".CSV"                        ' ***
         gobjCommDB.pfcCSV_Write_Main()
-        strWK_PATH = gobjCommDB.mstrCSV_Write_File_Name
         intWk = gobjCommDB.mintCSV_Write_Status
 
         If intWk = 0 Then
@@ -1474,7 +1449,6 @@ Public Class mFrmSIZE_OUT
     End Function
 
     Private Function fncCSV_Write_Item() As Boolean
-        Dim intRowCnt As Integer
         Dim intColCnt As Integer
         Dim drItem As DataRow
         Dim strCSV_Text As String
@@ -1504,8 +1478,8 @@ Public Class mFrmSIZE_OUT
 
             ' Each line ends with a comma. The field order BUMON, BUMONNM, MAIN, SUB, NM matches
             ' the title row.
-            For intRowCnt = 0 To intColCount - 1
-                strCSV_Text += drItem(intRowCnt).ToString & ","
+            For intColCnt = 0 To intColCount - 1
+                strCSV_Text += drItem(intColCnt).ToString & ","
             Next
 
 
