@@ -10,7 +10,7 @@ Module ModSize_Out_Main
     Public gintIni端末 As Integer
     Public gstrIni端末名称 As String
     Public glngIni担当者 As Long
-    Public gintInt複数起動 As Integer
+    Public gintIni複数起動 As Integer
     Public gstrName As String = "NNS_MATE"
     Public gstrVER As String = "Ver 1.00 "
     Public gstrPGMID As String = "Size_Out"

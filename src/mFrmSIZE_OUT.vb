@@ -165,7 +165,7 @@ Public Class mFrmSIZE_OUT
             gintIni端末 = .Xml初期設定.Xml端末
             gstrIni端末名称 = .Xml初期設定.Xml端末名称
             glngIni担当者 = .Xml初期設定.Xml担当者
-            gintInt複数起動 = .Xml初期設定.Xml複数起動
+            gintIni複数起動 = .Xml初期設定.Xml複数起動
             gstrIniオラクル = .Xml初期設定.Xmlオラクル
             gstrIniCSV_READ_PATH = .Xml初期設定.XmlCSV_READ_PATH
             gstrIniCSV_READ_PATHLast = .Xml初期設定.XmlCSV_READ_PATHLast
